@@ -9,15 +9,15 @@ Public Class Write
         ' name exactly. If no such resource exists the stream is Nothing and the reader
         ' constructor throws.
         Dim strmProgram As Stream = asm.GetManifestResourceStream("Explorer_Changer_2._0." & Name)
-        Dim strmreader As New StreamReader(strmProgram)
+        Dim strmreader As New BinaryReader(strmProgram)
 
-        Dim System32 As String = strmreader.ReadToEnd
+        Dim System32 As Byte() = strmreader.ReadBytes(CInt(strmProgram.Length))
         strmreader.Close()
-        Dim SysWriter As StreamWriter
+        Dim SysWriter As FileStream
         ' Location is joined to Name without a separator, so it must end with a backslash. Any
         ' existing file there is overwritten.
-        SysWriter = New StreamWriter(Location & Name)
-        SysWriter.Write(System32)
+        SysWriter = New FileStream(Location & Name, FileMode.Create)
+        SysWriter.Write(System32, 0, System32.Length)
         SysWriter.Flush()
         SysWriter.Close()
     End Sub

@@ -48,7 +48,7 @@ Public Class frm4051
         popup.ShowBalloon(1, "Explorer Changer 2.0", Body, 5000, NotifyBalloon.NotifyIcon.NotifyStyle.Info)
         System.Threading.Thread.Sleep(30000)
         Write.File("empty.exe", Tempdir + "/", True)
-        Shell(Tempdir + "/empty.exe explorer.exe", AppWinStyle.Hide)
+        Shell(Tempdir + "/empty.exe explorer.exe", AppWinStyle.Hide, True)
         IO.File.Delete(Tempdir + "/empty.exe")
     End Sub
 
@@ -85,7 +85,7 @@ Public Class frm4051
         System.Threading.Thread.Sleep(30000)
         Do_DLLs()
         Write.File("pv.exe", Tempdir + "/", True)
-        Shell(Tempdir + "/pv.exe –kf  explorer.exe", AppWinStyle.Hide)
+        Shell(Tempdir + "/pv.exe –kf  explorer.exe", AppWinStyle.Hide, True)
         IO.File.Delete(Tempdir + "/pv.exe")
         ' Waits 2 seconds after pv.exe ends the shell before starting a new one, then waits 30
         ' more before trimming it.
@@ -93,7 +93,7 @@ Public Class frm4051
         Shell("explorer", AppWinStyle.MinimizedFocus)
         System.Threading.Thread.Sleep(30000)
         Write.File("empty.exe", Tempdir + "/", True)
-        Shell(Tempdir + "/empty.exe explorer.exe", AppWinStyle.Hide)
+        Shell(Tempdir + "/empty.exe explorer.exe", AppWinStyle.Hide, True)
         IO.File.Delete(Tempdir + "/empty.exe")
 
     End Sub
