@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The timer thread's work on the shell, run as that thread runs it, on the explorer stand-in that
 ''' tests/run puts on PATH; each test ends every explorer it leaves.
