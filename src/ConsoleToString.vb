@@ -88,6 +88,9 @@ Public Class ConsoleToString
 
             ' bInheritHandles must be True or the child never gets the pipe's write end.
             If CreateProcess(vbNullString, order, sa1, sa2, True, 0&, System.DBNull.Value, vbNullString, alaodemonio, procesino) Then
+                ' The parent's copy of the write end has to be closed, or the read never sees
+                ' the end of the pipe.
+                CloseHandle(lwPipe)
                 Do
                     System.Array.Clear(chars, 0, chars.Length)
                     ' ReadFile returns 0 once the pipe is drained and every write handle is
@@ -102,11 +105,13 @@ Public Class ConsoleToString
                     Next
                     txt1.Text = txt1.Text & resultado
                     System.Windows.Forms.Application.DoEvents()
-                    ' The parent's copy of the write end has to be closed, or the read never sees
-                    ' the end of the pipe.
-                    CloseHandle(lwPipe)
                 Loop
                 CloseHandle(lReadPipe)
+                CloseHandle(procesino.hProcess)
+                CloseHandle(procesino._hThread)
+            Else
+                CloseHandle(lReadPipe)
+                CloseHandle(lwPipe)
             End If
         End If
     End Sub

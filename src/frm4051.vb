@@ -28,7 +28,11 @@ Public Class frm4051
     End Sub
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        Shell(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Internet Explorer\IEXPLORE.EXE http://www.lanravik.com", AppWinStyle.NormalFocus)
+        Try
+            Process.Start("http://www.lanravik.com")
+        Catch ex As System.ComponentModel.Win32Exception
+            MsgBox(ex.Message, MsgBoxStyle.OKOnly, Nothing)
+        End Try
     End Sub
 
     Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
@@ -54,7 +58,7 @@ Public Class frm4051
 
     ''' <summary>
     ''' Deletes any file in the temp folder whose name matches a module loaded in an explorer
-    ''' process.
+    ''' process, save one that can't be deleted.
     ''' </summary>
     Sub Do_DLLs()
         Dim myProcesses() As Process
@@ -70,7 +74,11 @@ Public Class frm4051
                 Module_ = myModules(i)
                 fFound = IO.File.Exists(Tempdir + "/" + Module_.ModuleName)
                 If fFound Then
-                    IO.File.Delete(Tempdir + "/" + Module_.ModuleName)
+                    Try
+                        IO.File.Delete(Tempdir + "/" + Module_.ModuleName)
+                    Catch ex As UnauthorizedAccessException
+                        ' A file that is loaded as a module can't be deleted: it stays.
+                    End Try
                 End If
             Next
         Next

@@ -13,7 +13,12 @@ Public Class frmAbout
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Shell("C:\Program Files\Internet Explorer\IEXPLORE.EXE http://www.lanravik.com", AppWinStyle.MaximizedFocus)
+        ' The page opens in the default browser; where none opens it, the reason is shown.
+        Try
+            Process.Start("http://www.lanravik.com")
+        Catch ex As System.ComponentModel.Win32Exception
+            MsgBox(ex.Message, MsgBoxStyle.OKOnly, Nothing)
+        End Try
     End Sub
     Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Shell("C:\Program Files\Internet Explorer\IEXPLORE.EXE http://www.iexbeta.com", AppWinStyle.MaximizedFocus)

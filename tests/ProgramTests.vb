@@ -58,6 +58,20 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub LanraVik_MenuAndLinkSayWhyNoPageOpens()
+        ' Mono here opens no page for a link: each click shows why in a message box.
+        ClickMenu(57)
+        Assert.NotEqual("", Window("^ExplorerChanger20$"))
+        Xdo("mousemove --window " & Window("^OK$") & " 10 10 click 1")
+        ClickMenu(13)
+        Xdo("mousemove --window " & Window("^LanraVik$") & " 10 10 click 1")
+        Assert.NotEqual("", Window("^ExplorerChanger20$"))
+        Xdo("mousemove --window " & Window("^OK$") & " 10 10 click 1")
+        Assert.True(Gone("^ExplorerChanger20$"))
+        Assert.NotEqual("", Window("^About Explorer Changer 2.0$"))
+    End Sub
+
+    <Fact>
     Public Sub Exit_ClosesTheFormAndEndsTheProcess()
         ClickMenu(-12)
         Assert.True(program.WaitForExit(10000))

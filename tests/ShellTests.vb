@@ -58,4 +58,22 @@ Public Class ShellTests
         Assert.Single(Process.GetProcessesByName("explorer"))
         IO.File.Delete(otherFile)
     End Sub
+
+    <Fact>
+    Public Sub DLLs_LeavesAModuleFileThatCannotBeDeleted()
+        Threading.Thread.Sleep(1000)
+        Dim folder As String = NewFolder()
+        Dim moduleFile As String = folder & shell.MainModule.ModuleName
+        IO.File.WriteAllText(moduleFile, "")
+        GetType(frm4051).GetField("Tempdir", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, folder)
+        ' Windows refuses to delete a module in use; here the file is made immutable, or where
+        ' chattr is refused its folder is made read-only.
+        Process.Start("bash", "-c ""chattr +i '" & moduleFile & "' || chmod a-w '" & folder & "'""").WaitForExit()
+        Try
+            form.Do_DLLs()
+            Assert.True(IO.File.Exists(moduleFile))
+        Finally
+            Process.Start("chattr", "-i " & moduleFile).WaitForExit()
+        End Try
+    End Sub
 End Class
