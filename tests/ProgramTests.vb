@@ -32,11 +32,15 @@ Public Class ProgramTests
     Public Sub SendToTray_HidesAndTrayDoubleClickShows()
         Xdo("mousemove --window " & Window("^Send To tray$") & " 10 10 click 1")
         Assert.True(Gone("^Explorer Changer 2.0$"))
-        ' The start balloon covers the tray until its 15 s are up. The program's own tray icon is the
-        ' first in the tray, at its right end.
+        ' The start balloon covers the tray until its 15 s are up. The tray adds each icon at its left
+        ' end, so the program's own tray icon is the rightmost of the windows there that its X client,
+        ' the form's, made (the client is the window id's bits above the 21st).
         Assert.True(Gone("^Explorer Changer is running!$"))
         Dim tray As Dictionary(Of String, Integer) = Geometry(Window("^panel$"))
-        Xdo("mousemove " & (tray("X") + tray("WIDTH") - 12) & " " & (tray("Y") + 12) & " click --repeat 2 --delay 80 1")
+        Dim icon As Dictionary(Of String, Integer) = Xdo("search --onlyvisible --name """"").Split(vbLf).
+            Where(Function(w) CLng(w) >> 21 = CLng(form) >> 21).Select(AddressOf Geometry).
+            Where(Function(g) g("Y") >= tray("Y")).OrderBy(Function(g) g("X")).Last()
+        Xdo("mousemove " & (icon("X") + 12) & " " & (icon("Y") + 12) & " click --repeat 2 --delay 80 1")
         Assert.NotEqual("", Window("^Explorer Changer 2.0$"))
     End Sub
 
