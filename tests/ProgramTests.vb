@@ -21,6 +21,14 @@ Public Class ProgramTests
         Xdo("mousemove " & (menu("X") + 20) & " " & (menu("Y") + If(offset > 0, offset, menu("HEIGHT") + offset)) & " click 1")
     End Sub
 
+    ''' <summary>Waits for the message box, clicks its OK and waits for it to go.</summary>
+    Private Sub OkTheMessageBox()
+        ' MsgBox with no title takes the program's name as its caption.
+        Assert.NotEqual("", Window("^ExplorerChanger20$"))
+        Xdo("mousemove --window " & Window("^OK$") & " 10 10 click 1")
+        Assert.True(Gone("^ExplorerChanger20$"))
+    End Sub
+
     <Fact>
     Public Sub Start_ShowsFormAndBalloonAndLogs()
         Assert.NotEqual("", form)
@@ -55,23 +63,17 @@ Public Class ProgramTests
     <Fact>
     Public Sub Help_ShowsAMessageThatOkCloses()
         ClickMenu(32)
-        ' MsgBox with no title takes the program's name as its caption.
-        Assert.NotEqual("", Window("^ExplorerChanger20$"))
-        Xdo("mousemove --window " & Window("^OK$") & " 10 10 click 1")
-        Assert.True(Gone("^ExplorerChanger20$"))
+        OkTheMessageBox()
     End Sub
 
     <Fact>
     Public Sub LanraVik_MenuAndLinkSayWhyNoPageOpens()
         ' Mono here opens no page for a link: each click shows why in a message box.
         ClickMenu(57)
-        Assert.NotEqual("", Window("^ExplorerChanger20$"))
-        Xdo("mousemove --window " & Window("^OK$") & " 10 10 click 1")
+        OkTheMessageBox()
         ClickMenu(13)
         Xdo("mousemove --window " & Window("^LanraVik$") & " 10 10 click 1")
-        Assert.NotEqual("", Window("^ExplorerChanger20$"))
-        Xdo("mousemove --window " & Window("^OK$") & " 10 10 click 1")
-        Assert.True(Gone("^ExplorerChanger20$"))
+        OkTheMessageBox()
         Assert.NotEqual("", Window("^About Explorer Changer 2.0$"))
     End Sub
 
