@@ -6,7 +6,7 @@ Public Class ProgramTests
     Implements IDisposable
 
     Private ReadOnly folder As String = NewFolder()
-    Private ReadOnly program As Process = Process.Start(New ProcessStartInfo("mono", """" & GetType(frm4051).Assembly.Location & """") With {.WorkingDirectory = folder, .UseShellExecute = False})
+    Private ReadOnly program As Process = Process.Start(New ProcessStartInfo("mono", """" & GetType(frmMain).Assembly.Location & """") With {.WorkingDirectory = folder, .UseShellExecute = False})
     Private ReadOnly form As String = Window("^Explorer Changer 2.0$")
 
     Public Sub Dispose() Implements IDisposable.Dispose

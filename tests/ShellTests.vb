@@ -7,7 +7,7 @@ Public Class ShellTests
 
     Private ReadOnly temp As String = IO.Path.GetTempPath()
     Private ReadOnly shell As Process = Process.Start("explorer")
-    Private ReadOnly form As New frm4051
+    Private ReadOnly form As New frmMain
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ' The form's tray icon belongs to this thread: it goes here, not in a finalizer.
@@ -46,7 +46,7 @@ Public Class ShellTests
         Dim otherFile As String = temp & Guid.NewGuid().ToString()
         IO.File.WriteAllText(moduleFile, "")
         IO.File.WriteAllText(otherFile, "")
-        Dim reset As New Threading.Thread(Sub() GetType(frm4051).GetMethod("Do_Reset", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, Nothing))
+        Dim reset As New Threading.Thread(Sub() GetType(frmMain).GetMethod("Do_Reset", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, Nothing))
         reset.Start()
         ' The message box waits for OK.
         Xdo("mousemove --window " & Window("^OK$") & " 10 10 click 1")
@@ -65,7 +65,7 @@ Public Class ShellTests
         Dim folder As String = NewFolder()
         Dim moduleFile As String = folder & shell.MainModule.ModuleName
         IO.File.WriteAllText(moduleFile, "")
-        GetType(frm4051).GetField("Tempdir", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, folder)
+        GetType(frmMain).GetField("Tempdir", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, folder)
         ' Windows refuses to delete a module in use; here the file is made immutable, or where
         ' chattr is refused its folder is made read-only.
         Process.Start("bash", "-c ""chattr +i '" & moduleFile & "' || chmod a-w '" & folder & "'""").WaitForExit()

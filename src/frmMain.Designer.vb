@@ -1,4 +1,4 @@
-Partial Class frm4051
+Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -29,7 +29,7 @@ Partial Class frm4051
     Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frm4051))
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmMain))
         Me.tray = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.ContextMenu1 = New System.Windows.Forms.ContextMenu
         Me.MenuItem1 = New System.Windows.Forms.MenuItem
@@ -100,7 +100,7 @@ Partial Class frm4051
         Me.Button1.TabIndex = 1
         Me.Button1.Text = "Send To tray"
         '
-        'frm4051
+        'frmMain
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(456, 126)
@@ -109,7 +109,7 @@ Partial Class frm4051
         Me.Controls.Add(Me.Label1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
-        Me.Name = "frm4051"
+        Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Explorer Changer 2.0"
         Me.ResumeLayout(False)

@@ -2,7 +2,7 @@
 ''' Tray form. A separate thread runs a memory trim every ten minutes and a shell restart after six
 ''' trims.
 ''' </summary>
-Public Class frm4051
+Public Class frmMain
 
     Dim Tempdir As String = System.IO.Path.GetTempPath()
     Dim i As Integer
@@ -106,9 +106,9 @@ Public Class frm4051
 
     End Sub
 
-    Private Sub frm4051_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Write.Logit("This is a Test log file", "Log", "Log", ".txt", "")
-        ' This thread is not a background thread. frm4051_Closed calls End so the process stops
+        ' This thread is not a background thread. frmMain_Closed calls End so the process stops
         ' anyway.
         Dim t As New System.Threading.Thread(AddressOf timer_t)
         t.Start()
@@ -119,11 +119,11 @@ Public Class frm4051
         popup.ShowBalloon(1, "Explorer Changer 2.0", Body, 15000, NotifyBalloon.NotifyIcon.NotifyStyle.Info)
     End Sub
 
-    Private Sub frm4051_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmMain_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         End
     End Sub
 
-    Private Sub frm4051_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMain_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Hides the tray icon so it does not stay in the notification area after exit.
         Me.tray.Visible = False
     End Sub
