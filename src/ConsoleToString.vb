@@ -3,8 +3,8 @@
 ''' what comes back to the given RichTextBox.
 ''' </summary>
 Public Class ConsoleToString
-    Private Declare Function CreatePipe Lib "kernel32" (ByRef phReadPipe As Integer, ByRef plwPipe As Integer, ByRef lpPipeAttributes As SECURITY_ATTRIBUTES, ByVal nSize As Integer) As Integer
-    Private Declare Function CreateProcess Lib "kernel32" Alias "CreateProcessA" (ByVal lpApplicationName As String, ByVal lpCommandLine As String, ByRef lpProcessAttributes As SECURITY_ATTRIBUTES, ByRef lpThreadAttributes As SECURITY_ATTRIBUTES, ByVal bInheritHandles As Integer, ByVal dwCreationFlags As Integer, ByRef lpEnvironment As Object, ByVal lpCurrentDriectory As String, ByRef lpStartupInfo As STARTUPINFO, ByRef lpProcessInformation As PROCESS_INFORMATION) As Integer
+    Private Declare Function CreatePipe Lib "kernel32" (ByRef phReadPipe As Integer, ByRef phWritePipe As Integer, ByRef lpPipeAttributes As SECURITY_ATTRIBUTES, ByVal nSize As Integer) As Integer
+    Private Declare Function CreateProcess Lib "kernel32" Alias "CreateProcessA" (ByVal lpApplicationName As String, ByVal lpCommandLine As String, ByRef lpProcessAttributes As SECURITY_ATTRIBUTES, ByRef lpThreadAttributes As SECURITY_ATTRIBUTES, ByVal bInheritHandles As Integer, ByVal dwCreationFlags As Integer, ByRef lpEnvironment As Object, ByVal lpCurrentDirectory As String, ByRef lpStartupInfo As STARTUPINFO, ByRef lpProcessInformation As PROCESS_INFORMATION) As Integer
     Private Declare Sub GetStartupInfo Lib "kernel32" Alias "GetStartupInfoA" (ByRef lpStartupInfo As STARTUPINFO)
     Private Declare Function ReadFile Lib "kernel32" (ByVal hFile As Integer, ByRef bt As Byte, ByVal nNumberOfBytesToRead As Integer, ByRef lpNumberOfBytesRead As Integer, ByRef lpOverlapped As Integer) As Integer
     Private Declare Function SetWindowText Lib "user32" Alias "SetWindowTextA" (ByVal hwnd As Integer, ByVal lpString As String) As Integer
@@ -13,8 +13,8 @@ Public Class ConsoleToString
 
 
       Private Structure OVERLAPPED
-        Dim ternal As Integer 'Reserved; do not use used to be "Internal"
-        Dim ternalHigh As Integer 'Reserved; do not use
+        Dim Internal As Integer 'Reserved; do not use
+        Dim InternalHigh As Integer 'Reserved; do not use
         Dim offset As Integer 'This along with offsetHigh form ULONGLONG offset into file
         Dim OffsetHigh As Integer 'which begins operation. must be omitted For pipes/devices
         Dim hEvent As Integer 'A handle to a manual reset event (synchronization object) which is set to the signaled state 'when the operation has completed. This must be valid handle, You can get one by CreateEvent
@@ -22,9 +22,9 @@ Public Class ConsoleToString
 
     Private Structure PROCESS_INFORMATION
         Dim hProcess As Integer
-        Dim _hThread As Integer
+        Dim hThread As Integer
         Dim dwProcessId As Integer
-        Dim _dwThreadId As Integer
+        Dim dwThreadId As Integer
     End Structure
     Private Structure SECURITY_ATTRIBUTES
         Dim nLength As Integer
@@ -108,7 +108,7 @@ Public Class ConsoleToString
                 Loop
                 CloseHandle(lReadPipe)
                 CloseHandle(procesino.hProcess)
-                CloseHandle(procesino._hThread)
+                CloseHandle(procesino.hThread)
             Else
                 CloseHandle(lReadPipe)
                 CloseHandle(lwPipe)
