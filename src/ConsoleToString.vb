@@ -52,17 +52,17 @@ Public Class ConsoleToString
         Dim hStdError As Integer
     End Structure
 
-    Public Sub ReadProcessOutput(ByRef order As String, ByRef txt1 As RichTextBox)
+    Public Sub ReadProcessOutput(ByRef command As String, ByRef txt1 As RichTextBox)
         Dim chars() As Byte
         ReDim chars(1024)
         Dim lReadPipe As Integer
-        Dim lwPipe As Integer
+        Dim lWritePipe As Integer
         Dim lBytesRead As Integer
-        Dim procesino As PROCESS_INFORMATION
+        Dim processInfo As PROCESS_INFORMATION
         Dim sa As SECURITY_ATTRIBUTES
         Dim sa1 As SECURITY_ATTRIBUTES
         Dim sa2 As SECURITY_ATTRIBUTES
-        Dim alaodemonio As STARTUPINFO
+        Dim startInfo As STARTUPINFO
         Dim resultado As String
         ' Only the pipe's attributes need bInheritHandle set, so the child process can inherit the
         ' write end; sa1 and sa2 just need nLength filled in.
@@ -71,26 +71,26 @@ Public Class ConsoleToString
         sa.nLength = Len(sa)
         sa1.nLength = Len(sa1)
         sa2.nLength = Len(sa2)
-        If CreatePipe(lReadPipe, lwPipe, sa, 0) Then
+        If CreatePipe(lReadPipe, lWritePipe, sa, 0) Then
 
             ' cb must hold the structure size before GetStartupInfo fills it from the current
             ' process.
-            alaodemonio.cb = Len(alaodemonio)
-            GetStartupInfo(alaodemonio)
+            startInfo.cb = Len(startInfo)
+            GetStartupInfo(startInfo)
 
-            alaodemonio.hStdOutput = lwPipe
-            alaodemonio.hStdError = lwPipe
+            startInfo.hStdOutput = lWritePipe
+            startInfo.hStdError = lWritePipe
 
             ' &H100 (STARTF_USESTDHANDLES) makes the hStd fields count, and &H1
             ' (STARTF_USESHOWWINDOW) makes wShowWindow count; False is 0, which hides the window.
-            alaodemonio.dwFlags = &H100 Or &H1
-            alaodemonio.wShowWindow = False
+            startInfo.dwFlags = &H100 Or &H1
+            startInfo.wShowWindow = False
 
             ' bInheritHandles must be True or the child never gets the pipe's write end.
-            If CreateProcess(vbNullString, order, sa1, sa2, True, 0&, System.DBNull.Value, vbNullString, alaodemonio, procesino) Then
+            If CreateProcess(vbNullString, command, sa1, sa2, True, 0&, System.DBNull.Value, vbNullString, startInfo, processInfo) Then
                 ' The parent's copy of the write end has to be closed, or the read never sees
                 ' the end of the pipe.
-                CloseHandle(lwPipe)
+                CloseHandle(lWritePipe)
                 Do
                     System.Array.Clear(chars, 0, chars.Length)
                     ' ReadFile returns 0 once the pipe is drained and every write handle is
@@ -107,11 +107,11 @@ Public Class ConsoleToString
                     System.Windows.Forms.Application.DoEvents()
                 Loop
                 CloseHandle(lReadPipe)
-                CloseHandle(procesino.hProcess)
-                CloseHandle(procesino.hThread)
+                CloseHandle(processInfo.hProcess)
+                CloseHandle(processInfo.hThread)
             Else
                 CloseHandle(lReadPipe)
-                CloseHandle(lwPipe)
+                CloseHandle(lWritePipe)
             End If
         End If
     End Sub
