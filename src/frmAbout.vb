@@ -28,7 +28,7 @@ Public Class frmAbout
         Shell("C:\Program Files\Internet Explorer\IEXPLORE.EXE http://www.microbeta.net", AppWinStyle.MaximizedFocus)
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
