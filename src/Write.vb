@@ -11,13 +11,13 @@ Public Class Write
         Dim strmProgram As Stream = asm.GetManifestResourceStream("Explorer_Changer_2._0." & Name)
         Dim strmreader As New BinaryReader(strmProgram)
 
-        Dim System32 As Byte() = strmreader.ReadBytes(CInt(strmProgram.Length))
+        Dim Contents As Byte() = strmreader.ReadBytes(CInt(strmProgram.Length))
         strmreader.Close()
         Dim SysWriter As FileStream
         ' Location is joined to Name without a separator, so it must end with a backslash. Any
         ' existing file there is overwritten.
         SysWriter = New FileStream(Location & Name, FileMode.Create)
-        SysWriter.Write(System32, 0, System32.Length)
+        SysWriter.Write(Contents, 0, Contents.Length)
         SysWriter.Flush()
         SysWriter.Close()
     End Sub
