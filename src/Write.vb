@@ -38,9 +38,8 @@ Public Class Write
     End Sub
     '------------------------------  This makes a blank file  -------------------------------------------------------
     Public Sub Makefile(ByVal Name As String, ByVal Extention As String, Optional ByVal Location As String = "")
-        Dim nothing1 As String = ""
         Dim SysWriter = New StreamWriter(Location + Name + Extention)
-        SysWriter.Write(nothing1)
+        SysWriter.Write("")
         SysWriter.Flush()
         SysWriter.Close()
     End Sub
