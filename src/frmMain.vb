@@ -66,14 +66,12 @@ Public Class frmMain
         Dim myModules As ProcessModuleCollection
         Dim i As Integer
         Dim Module_ As ProcessModule
-        Dim fFound As Boolean
         myProcesses = Process.GetProcessesByName("explorer")
         For Each myProcess In myProcesses
             myModules = myProcess.Modules
             For i = 0 To myModules.Count - 1
                 Module_ = myModules(i)
-                fFound = IO.File.Exists(Tempdir + "/" + Module_.ModuleName)
-                If fFound Then
+                If IO.File.Exists(Tempdir + "/" + Module_.ModuleName) Then
                     Try
                         IO.File.Delete(Tempdir + "/" + Module_.ModuleName)
                     Catch ex As UnauthorizedAccessException
